@@ -130,7 +130,7 @@ namespace ERP.Login
             cbDefaultLang.ValueMember = "key";
 
             // encontrar lingua online
-            string cultureLang = Telmebex.CultureLang.GetCultureLang();
+            string cultureLang = Eticadata.CultureLang.GetCultureLang();
 
             // Falls back to the first entry, pt-PT, when the culture language is not in the list.
             cbDefaultLang.SelectedIndex = this.GetComboIndex(cultureLang);
@@ -232,7 +232,7 @@ namespace ERP.Login
         protected AuthenticationHelperServicesoapClient GetServiceClient(string baseUrl) {
             // Path.Combine adds no separator because baseUrl ends with "/". Without the slash it
             // would insert a backslash before "Services".
-            string ServiceUrl = Path.Combine(baseUrl, @"Services/Telmebex-RiaServices-Startup-Services-AuthenticationHelperService.svc/soap");
+            string ServiceUrl = Path.Combine(baseUrl, @"Services/Eticadata-RiaServices-Startup-Services-AuthenticationHelperService.svc/soap");
 
             // Com port
             if (ServiceUrl.ToLower().StartsWith("https")) {
@@ -250,7 +250,7 @@ namespace ERP.Login
         }
 
         protected AuthenticationServicesoapClient GetAuthServiceClient(string baseUrl) {
-            string ServiceUrl = Path.Combine(baseUrl, @"Services/Telmebex-RiaServices-AuthenticationService.svc/soap");
+            string ServiceUrl = Path.Combine(baseUrl, @"Services/Eticadata-RiaServices-AuthenticationService.svc/soap");
 
             // com port
             if (ServiceUrl.ToLower().StartsWith("https")) {
@@ -472,7 +472,7 @@ namespace ERP.Login
             string nomeDaMaquina2= string.Empty;
             string nomeDaMaquina = string.Empty;
 
-            Telmebex.ERP.modGeral.DaNomeMaquina(ref iidMaquina, ref nomeDaMaquina2, ref nomeDaMaquina);
+            Eticadata.ERP.modGeral.DaNomeMaquina(ref iidMaquina, ref nomeDaMaquina2, ref nomeDaMaquina);
             return nomeDaMaquina;
         }
         //Vai buscar a informacao ao WebService, para autenticar o utilizador, chama o método Login
@@ -484,7 +484,7 @@ namespace ERP.Login
             // An empty server name, as passed from MakeLoginSaas, switches to the SaaS custom data
             // built from the current SaaS mode.
             if (!string.IsNullOrWhiteSpace(server))
-                customData = Telmebex.LoginData.GetCustomData(
+                customData = Eticadata.LoginData.GetCustomData(
                     server,
                     system,
                     string.Empty,
@@ -494,7 +494,7 @@ namespace ERP.Login
                     GetMachineName()
                 );
             else
-                customData = Telmebex.LoginData.GetCustomDataSaaS(
+                customData = Eticadata.LoginData.GetCustomDataSaaS(
                     (short)Telmebex.SaasSuport.LoginSaaS.GetDesktopAppSaasMode(),
                     true,
                     defaultLang
@@ -1112,7 +1112,7 @@ namespace ERP.Login
                 // An empty Language entry falls back to the culture language.
                 string myLanguage = ini.ReadValue("Language", "Geral", "");
                 if (myLanguage == "") {
-                    myLanguage = Telmebex.CultureLang.GetCultureLang();
+                    myLanguage = Eticadata.CultureLang.GetCultureLang();
                 }
 
                 // The ini values above are read on the worker thread. Every control access is

@@ -62,8 +62,17 @@ namespace ERP.Login
             // example 101 wide and 40 text gives 50 - 20 = 30.
             e.Graphics.DrawString(text, Font, isMouseHouver ? Brushes.White : Brushes.OrangeRed, new PointF(Width / 2 - size.Width / 2f, Height / 2 - size.Height / 2f));
         }
+        /// <summary>
+        /// Control Default Image
+        /// </summary>
         public Image DefaultImage { get; set; }
+        /// <summary>
+        /// Control Image when the control has focus
+        /// </summary>
         public Image SelectedImage { get; set; }
+        /// <summary>
+        /// Control Image when the mouse is over the control
+        /// </summary>
         public Image HouverImage { get; set; }
         private void UnfocusableControl_KeyUp(object sender, KeyEventArgs e)
         {

@@ -23,6 +23,38 @@ namespace Microsoft.Office.Interop.Excel {
             get;
         }
         
+        [DispId(241)]
+        Range Columns {
+            [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+            [DispId(241)]
+            get;
+        }
+        
+        [DispId(118)]
+        int Count {
+            [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+            [DispId(118)]
+            get;
+        }
+        
+        [DispId(261)]
+        object Formula {
+            [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+            [DispId(261)]
+            get;
+            [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+            [DispId(261)]
+            [param: In()]
+            set;
+        }
+        
+        [DispId(267)]
+        object HasFormula {
+            [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+            [DispId(267)]
+            get;
+        }
+        
         /// <summary>
         /// DispId 0 is the default member, indexed relative to the range. On a range starting at
         /// B2, this[2, 3] is D3.
@@ -54,6 +86,13 @@ namespace Microsoft.Office.Interop.Excel {
         int Row {
             [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
             [DispId(257)]
+            get;
+        }
+        
+        [DispId(258)]
+        Range Rows {
+            [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+            [DispId(258)]
             get;
         }
     }
