@@ -21,7 +21,7 @@ Partial Public Class FrmLogin
     FR
   End Enum
 
-  Dim myUiUtils As Eticadata.Common.UIUtils
+  Dim myUiUtils As Global.Eticadata.Common.UIUtils
   Private myAppName As String = "BAddIn"
   Dim myDirectoriaReports As String
   ''' <summary>
@@ -236,7 +236,7 @@ Partial Public Class FrmLogin
       Dim guidMachineFootprint As System.Guid = Guid.NewGuid()
       Dim password As String = String.Empty
       Dim lang As String = myLanguage
-      Dim customData As String = Eticadata.LoginData.GetCustomData(sBase, sistema, guidMachineFootprint.ToString, Not ChkIntegrado.Checked, False, lang)
+      Dim customData As String = Global.Eticadata.LoginData.GetCustomData(sBase, sistema, guidMachineFootprint.ToString, Not ChkIntegrado.Checked, False, lang)
       Dim myClient = GetAuthServiceClient(ServerTextBox.Text)
 
 
