@@ -14,6 +14,7 @@ Namespace Eticadata.ERP
     End Enum
 
     Friend Sistema As XElement
+    Private myAutenticado As Boolean
     Private myEmpresa As New Empresa(Me, Nothing)
     Private myExercicio As New Exercicio(Nothing)
 
@@ -47,18 +48,25 @@ Namespace Eticadata.ERP
         Return False
       End If
       Me.Sistema = xml
+      myAutenticado = False
       Return True
     End Function
 
     Public Function Login(utilizador As String, password As String) As LoginResult
-      Return DadosErp.Autentica(Sistema, utilizador, password, True)
+      Return Autentica(DadosErp.Autentica(Sistema, utilizador, password, True))
     End Function
 
     Public Function LoginDomain() As LoginResult
-      Return DadosErp.Autentica(Sistema, Environment.UserName, Nothing, False)
+      Return Autentica(DadosErp.Autentica(Sistema, Environment.UserName, Nothing, False))
+    End Function
+
+    Private Function Autentica(resultado As LoginResult) As LoginResult
+      myAutenticado = (resultado = LoginResult.OK)
+      Return resultado
     End Function
 
     Public Sub OpenEmpresa(codigo As String)
+      If Not myAutenticado Then Throw New Exception("Não existe um utilizador com sessão iniciada no ERP.")
       Dim xml As XElement = DadosErp.Empresa(Sistema, codigo)
       If xml Is Nothing Then Throw New Exception("Empresa '" & codigo & "' não existe.")
       myEmpresa = New Empresa(Me, xml)
