@@ -243,7 +243,7 @@ Namespace Eticadata.ERP
       {enumMSGETI.MSGETI_ExtFrm_Fc, "Fc"}, {enumMSGETI.MSGETI_ExtFrm_A, "A"}, {enumMSGETI.MSGETI_FM_CF, "CF"},
       {enumMSGETI.TMETIN_ERRLINCENCA, "Erro na licença."},
       {enumMSGETI.ETIEXC_INICIALIZA, "Não foi possível inicializar a aplicação."},
-      {enumMSGETI.TMETIN_PREENCHER_DADOS, "Preencha todos os dados de acesso."},
+      {enumMSGETI.TMETIN_PREENCHER_DADOS, "Preencha corretamente os dados de acesso."},
       {enumMSGETI.TMETIN_LOGINERRO, "Utilizador ou palavra-passe inválidos."},
       {enumMSGETI.ETIUM_PASSEXP, "O utilizador está bloqueado."},
       {enumMSGETI.ETIERR_BAOPEMPRESA, "Erro ao abrir a empresa. "},

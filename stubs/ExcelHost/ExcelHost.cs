@@ -28,6 +28,9 @@ namespace ExcelHost
                 var setup = new AppDomainSetup { ApplicationBase = Path.GetDirectoryName(addin), ConfigurationFile = addin + ".config" };
                 return AppDomain.CreateDomain("Excel", null, setup).ExecuteAssembly(typeof(Program).Assembly.Location, args);
             }
+            // Mono's WCF client can wait for its reply on the UI thread's synchronization context,
+            // which is blocked in the call itself, until the call times out: the UI thread keeps none.
+            System.Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = false;
             var excel = new Excel(Assembly.LoadFrom(addin));
             excel.AutoOpen();
             string line;

@@ -550,7 +550,7 @@ namespace ERP.Login
                 webRequest.AuthenticationLevel = System.Net.Security.AuthenticationLevel.MutualAuthRequested;
                 webRequest.UseDefaultCredentials = true;
 
-                HttpWebResponse webResponse = (HttpWebResponse)webRequest.GetResponse();
+                using (HttpWebResponse webResponse = (HttpWebResponse)webRequest.GetResponse())
                 if (webResponse.StatusCode == HttpStatusCode.OK)
                     return true;
                 else

@@ -196,7 +196,7 @@ namespace ERP.Login
 
             ChkIntegrado.Checked = false;
             chkOcultarConfigs.Checked = false;
-            myLanguageIni = myLanguage.ToLower();
+            myLanguageIni = (myLanguage ?? Eticadata.CultureLang.GetCultureLang()).ToLower();
 
             if (!string.IsNullOrEmpty(txtURL.Text))
             {
@@ -260,7 +260,7 @@ namespace ERP.Login
 
                 ERP.Login.Authentication.QueryResultOfEtiUser resEtiUsr = GetAuthServiceClient(txtURL.Text).Login(UsernameTextBox.Text, PasswordTextBox.Text, false, myAuthentication);
 
-                if (resEtiUsr.RootResults != null && resEtiUsr.RootResults[0].loginResult != 0)
+                if (resEtiUsr.RootResults != null && resEtiUsr.RootResults[0].loginResult == 0)
                 {
                     myLoginInfo = GetServiceClient(txtURL.Text).GetSystemInfo(dbServer);
                     GalroTia.MyRibbon.ConnectOrganization = GetAuthServiceOpenEmpresa(txtURL.Text);
