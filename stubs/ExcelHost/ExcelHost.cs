@@ -1,6 +1,7 @@
 // Stand-in for Excel, the host of the add-in: `mono ExcelHost.exe <add-in dll>` loads the add-in
 // with its own .config (as Excel-DNA does), registers its functions and commands by name, calls
-// AutoOpen, and keeps one workbook (two worksheets and a chart sheet) that typed lines change.
+// AutoOpen, shows the ribbon of each ExcelRibbon, and keeps one workbook (two worksheets and a chart
+// sheet) that typed lines change.
 // The add-in sees these objects through its own interop interfaces (ExcelObject).
 using System;
 using System.Collections;
@@ -14,7 +15,9 @@ using System.Runtime.Remoting;
 using System.Runtime.Remoting.Messaging;
 using System.Runtime.Remoting.Proxies;
 using System.Text.RegularExpressions;
+using System.Xml.Linq;
 using ExcelDna.Integration;
+using ExcelDna.Integration.CustomUI;
 
 namespace ExcelHost
 {
@@ -31,6 +34,7 @@ namespace ExcelHost
             // Mono's WCF client can wait for its reply on the UI thread's synchronization context,
             // which is blocked in the call itself, until the call times out: the UI thread keeps none.
             System.Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = false;
+            Console.InputEncoding = Console.OutputEncoding = new System.Text.UTF8Encoding(false);
             var excel = new Excel(Assembly.LoadFrom(addin));
             excel.AutoOpen();
             string line;
@@ -57,6 +61,8 @@ namespace ExcelHost
         readonly Dictionary<string, MethodInfo> functions = new Dictionary<string, MethodInfo>(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, MethodInfo> commands = new Dictionary<string, MethodInfo>(StringComparer.OrdinalIgnoreCase);
         readonly List<IExcelAddIn> addIns = new List<IExcelAddIn>();
+        readonly List<Type> ribbonTypes = new List<Type>();
+        readonly List<Ribbon> ribbons = new List<Ribbon>();
         readonly Workbook workbook;
         Folha activeSheet;
         Intervalo activeCell;
@@ -74,6 +80,8 @@ namespace ExcelHost
                 }
                 if (typeof(IExcelAddIn).IsAssignableFrom(type) && !type.IsAbstract)
                     addIns.Add((IExcelAddIn)Activator.CreateInstance(type));
+                if (typeof(ExcelRibbon).IsAssignableFrom(type) && !type.IsAbstract)
+                    ribbonTypes.Add(type);
             }
             workbook = new Workbook(this);
             activeSheet = (Folha)workbook[1];
@@ -81,7 +89,12 @@ namespace ExcelHost
             ExcelDnaUtil.Application = ExcelObject.Wrap(this);
         }
 
-        public void AutoOpen() { addIns.ForEach(a => a.AutoOpen()); }
+        /// <summary>Opens the add-ins, then loads their ribbons, as Excel does.</summary>
+        public void AutoOpen()
+        {
+            addIns.ForEach(a => a.AutoOpen());
+            ribbons.AddRange(ribbonTypes.Select(t => new Ribbon((ExcelRibbon)Activator.CreateInstance(t))));
+        }
         public void AutoClose() { addIns.ForEach(a => a.AutoClose()); }
 
         public const int Automatic = -4105, Manual = -4135;
@@ -89,6 +102,7 @@ namespace ExcelHost
         public object ActiveSheet => activeSheet;
         public int Calculation { get; set; } = Automatic;
         public bool ScreenUpdating { get; set; } = true;
+        public LanguageSettings LanguageSettings { get; } = new LanguageSettings();
         public Workbook Sheets => workbook;
 
         public void CalculateFull()
@@ -146,7 +160,7 @@ namespace ExcelHost
             return value == null ? Activator.CreateInstance(type) : Convert.ChangeType(value, type, CultureInfo.InvariantCulture);
         }
 
-        /// <summary>One typed line: A1 text, = formula, show A1[:C5], select [Sheet!]A1, run macro.</summary>
+        /// <summary>One typed line: A1 text, = formula, show A1[:C5], select [Sheet!]A1, run macro, ribbon, press id.</summary>
         public string Command(string line)
         {
             string[] parts = line.Split(new[] { ' ' }, 2);
@@ -157,6 +171,10 @@ namespace ExcelHost
                 case "=": return Texto(Evaluate(rest, activeSheet));
                 case "show": return Show(rest);
                 case "run": Run(rest); return null;
+                case "ribbon": return string.Join(Environment.NewLine, ribbons.Select(r => r.Show()));
+                case "press":
+                    ribbons.First(r => r.Has(rest)).Press(rest);
+                    return null;
                 case "select":
                     string[] sheetAndCell = rest.Split('!');
                     if (sheetAndCell.Length > 1) activeSheet = workbook.OfType<Folha>().First(s => s.Name.Equals(sheetAndCell[0], StringComparison.OrdinalIgnoreCase));
@@ -358,7 +376,7 @@ namespace ExcelHost
 
         public string TypeName { get; set; }
 
-        public bool CanCastTo(Type fromType, object o) => fromType.IsInterface && fromType.Namespace == "Microsoft.Office.Interop.Excel";
+        public bool CanCastTo(Type fromType, object o) => fromType.IsInterface && fromType.Namespace.StartsWith("Microsoft.Office.");
 
         public override IMessage Invoke(IMessage msg)
         {
@@ -378,6 +396,66 @@ namespace ExcelHost
             {
                 return new ReturnMessage(ex.InnerException, call);
             }
+        }
+    }
+
+    /// <summary>Excel's language settings: the user interface speaks the machine's language.</summary>
+    public class LanguageSettings : MarshalByRefObject
+    {
+        [IndexerName("LanguageID")]
+        public int this[int Id] => CultureInfo.CurrentUICulture.LCID;
+    }
+
+    /// <summary>
+    /// A ribbon built from an ExcelRibbon's CustomUI: its buttons, their labels (asked of the
+    /// ribbon once, until it invalidates them) and their onAction callbacks.
+    /// </summary>
+    public class Ribbon : IRibbonUI
+    {
+        readonly ExcelRibbon owner;
+        readonly List<XElement> buttons;
+        readonly Dictionary<string, string> labels = new Dictionary<string, string>();
+
+        public Ribbon(ExcelRibbon owner)
+        {
+            this.owner = owner;
+            XElement customUI = XElement.Parse(owner.GetCustomUI("Microsoft.Excel.Workbook"));
+            buttons = customUI.Descendants().Where(e => e.Name.LocalName == "button").ToList();
+            if (customUI.Attribute("onLoad") != null) Call(customUI.Attribute("onLoad").Value, this);
+        }
+
+        public void Invalidate() => labels.Clear();
+
+        public bool Has(string id) => buttons.Any(b => b.Attribute("id").Value == id);
+
+        public void Press(string id)
+        {
+            XElement button = buttons.First(b => b.Attribute("id").Value == id);
+            Call(button.Attribute("onAction").Value, new Control(button));
+        }
+
+        public string Show() => string.Join(Environment.NewLine, buttons.Select(b => b.Attribute("id").Value + "\t" + Label(b)));
+
+        string Label(XElement button)
+        {
+            string id = button.Attribute("id").Value;
+            if (!labels.ContainsKey(id))
+                labels[id] = button.Attribute("label")?.Value ?? (string)Call(button.Attribute("getLabel").Value, new Control(button));
+            return labels[id];
+        }
+
+        object Call(string callback, object argument) => owner.GetType().GetMethod(callback).Invoke(owner, new[] { argument });
+
+        class Control : IRibbonControl
+        {
+            public Control(XElement button)
+            {
+                Id = button.Attribute("id").Value;
+                Tag = button.Attribute("tag")?.Value;
+            }
+
+            public string Id { get; }
+            public string Tag { get; }
         }
     }
 }

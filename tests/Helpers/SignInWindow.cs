@@ -57,10 +57,7 @@ namespace Tests
 
         public static void Open<T>(T form, Action<T> steps) where T : Form
         {
-            // As the Excel stand-in does: Mono's WCF client can wait for its reply on the UI
-            // thread's context, which is blocked in the call, until the call times out.
-            WindowsFormsSynchronizationContext.AutoInstall = false;
-            System.Threading.SynchronizationContext.SetSynchronizationContext(null);
+            NoUiContext();
             Exception error = null;
             form.Shown += (s, e) =>
             {
@@ -70,6 +67,16 @@ namespace Tests
             };
             form.ShowDialog();
             if (error != null) ExceptionDispatchInfo.Capture(error).Throw();
+        }
+
+        /// <summary>
+        /// As the Excel stand-in does: Mono's WCF client can wait for its reply on the UI thread's
+        /// context, which is blocked in the call, until the call times out.
+        /// </summary>
+        public static void NoUiContext()
+        {
+            WindowsFormsSynchronizationContext.AutoInstall = false;
+            System.Threading.SynchronizationContext.SetSynchronizationContext(null);
         }
 
         /// <summary>Picks server and system, types user and password, presses the button.</summary>

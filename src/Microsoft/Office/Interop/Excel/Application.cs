@@ -29,6 +29,13 @@ namespace Microsoft.Office.Interop.Excel {
             get;
         }
         
+        [DispId(1640)]
+        Microsoft.Office.Core.LanguageSettings LanguageSettings {
+            [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+            [DispId(1640)]
+            get;
+        }
+        
         [DispId(316)]
         XlCalculation Calculation {
             [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
