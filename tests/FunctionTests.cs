@@ -115,6 +115,8 @@ namespace Tests
         {
             Assert.Equal(new object[,] { { "Conta", "Valor" }, { "62", "100" }, { "63", "40" }, { "64", "7" } }, Funcoes.FromConsulta("Q1", "", 0, "2024"));
             Assert.Equal(new object[,] { { "Conta", "Valor" }, { "63", "40" }, { "64", "7" } }, Funcoes.FromConsultaInsere("Q1", "", 0, "2024", false, true, 2, 3));
+            Assert.Equal(new object[,] { { "Conta", "Valor" }, { "71", "5" }, { "72", "6" } }, Funcoes.FromConsultaExt("Q1", "", 0, "2024", "E2"));
+            Assert.Equal(new object[,] { { "Conta", "Valor" }, { "72", "6" } }, Funcoes.FromConsultaInsereExt("Q1", "", 0, "2024", false, true, 2, 0, "E2"));
         }
     }
 }

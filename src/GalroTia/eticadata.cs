@@ -620,8 +620,7 @@ namespace GalroTia
         }
 
         /// <summary>
-        /// Saved query result as a raw object so it can fill a range. The Ext variant instead
-        /// flattens it to text.
+        /// Saved query result as a raw object so it can fill a range, as the Ext variant does.
         /// </summary>
         [ExcelDna.Integration.ExcelFunction(IsHidden = true, Category = "Eticadata - Diversas", Description = "26648")]
         public static object FromConsulta(string IDConsulta, string Parametros, int Tipo, string Exercicio)
@@ -635,14 +634,14 @@ namespace GalroTia
         }
 
         /// <summary>
-        /// Returns a string, so an array result from the query is reduced to its ToString form.
+        /// Saved query result of the named company, returned unconverted so it can fill a range.
         /// </summary>
         [ExcelDna.Integration.ExcelFunction(IsHidden = true, Category = "Eticadata - Extendidas", Description = "26650")]
-        public static string FromConsultaExt(string IDConsulta, string Parametros, int Tipo, string Exercicio, string Empresa)
+        public static object FromConsultaExt(string IDConsulta, string Parametros, int Tipo, string Exercicio, string Empresa)
         {
             if (Eticadata.myIsInitialized)
             {
-                return Eticadata.objConfigMps.EvaluateFunctionsFromQuery(IDConsulta, Parametros, Tipo, Exercicio, Empresa).ToString();
+                return Eticadata.objConfigMps.EvaluateFunctionsFromQuery(IDConsulta, Parametros, Tipo, Exercicio, Empresa);
             }
 
             return string.Empty;
@@ -664,14 +663,14 @@ namespace GalroTia
         }
 
         /// <summary>
-        /// Extended insert variant. Like FromConsultaExt, it collapses the result to text.
+        /// Extended insert variant. Like FromConsultaExt, it returns the result unconverted.
         /// </summary>
         [ExcelDna.Integration.ExcelFunction(IsHidden = true, Category = "Eticadata - Extendidas", Description = "30292")]
-        public static string FromConsultaInsereExt(string IDConsulta, string Parametros, int Tipo, string Exercicio, bool InserirLinhas, bool MostrarCabecalho, int LinhaInicial, int LinhaFinal, string Empresa)
+        public static object FromConsultaInsereExt(string IDConsulta, string Parametros, int Tipo, string Exercicio, bool InserirLinhas, bool MostrarCabecalho, int LinhaInicial, int LinhaFinal, string Empresa)
         {
             if (Eticadata.myIsInitialized)
             {
-                return Eticadata.objConfigMps.EvaluateFunctionsFromQueryInsert(IDConsulta, Parametros, Tipo, Exercicio, InserirLinhas, MostrarCabecalho, LinhaInicial, LinhaFinal, Empresa).ToString();
+                return Eticadata.objConfigMps.EvaluateFunctionsFromQueryInsert(IDConsulta, Parametros, Tipo, Exercicio, InserirLinhas, MostrarCabecalho, LinhaInicial, LinhaFinal, Empresa);
             }
 
             return string.Empty;
