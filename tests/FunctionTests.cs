@@ -71,6 +71,8 @@ namespace Tests
             Assert.Equal(150, Funcoes.OrcamCc("CC2", 1, 3, 0, "2024"));
             Assert.Equal(10, Funcoes.Desvio("62", 1, 0, "2024"));
             Assert.Equal(-90, Funcoes.Desvio("62", 2, 0, "2024"));
+            Assert.Equal(-490, Funcoes.DesvioCc("CC1", 1, 0, "2024"));
+            Assert.Equal(-180, Funcoes.DesvioCc("CC2", 2, 0, "2024"));
             Assert.Equal(300, Funcoes.CustoFixo("6", 1, 3, 0, "2024"));
             Assert.Equal(100, Funcoes.CustoFixoExt("62", 1, 3, 0, "2024", "E1", " ", "", false));
             Assert.Equal(-1, Funcoes.CustoFixoExt("62", 1, 3, 0, "1999", "E1", "", "", false));

@@ -158,7 +158,11 @@ Namespace Eticadata.Generics
       Return Orcamento(exercicio, mes1, mes2, Function(o) o.@cc = cc)
     End Function
 
+    ''' <summary>A code of one of the active company's centres is a centre (by cc); any other an account.</summary>
     Public Function CFGet_Desvios(codigo As String, mes As Short, tipo As Short, tipoSaldo As Short, exercicio As String) As Double
+      If Emp("").Elements("centro").Any(Function(c) c.@codigo = codigo) Then
+        Return DebitoMenosCredito(Movs(Exe(Emp(""), exercicio), "", mes, mes).Where(Function(m) m.@cc = codigo)) - Orcamento(exercicio, mes, mes, Function(o) o.@cc = codigo)
+      End If
       Return DebitoMenosCredito(Movs(Exe(Emp(""), exercicio), codigo, mes, mes)) - Orcamento(exercicio, mes, mes, Function(o) o.@conta.StartsWith(codigo))
     End Function
 
