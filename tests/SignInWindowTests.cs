@@ -8,11 +8,18 @@ using Xunit;
 namespace Tests
 {
     /// <summary>The sign-in window against the web-service stand-in and the ERP stand-in (data/).</summary>
-    public class SignInWindowTests
+    public class SignInWindowTests : System.IDisposable
     {
+        readonly SavedSettings saved = new SavedSettings();
+
         public SignInWindowTests()
         {
             SignInWindow.SaveAddress(SignInWindow.Url);
+        }
+
+        public void Dispose()
+        {
+            saved.Dispose();
         }
 
         [Fact]

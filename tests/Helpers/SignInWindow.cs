@@ -1,10 +1,12 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Net;
 using System.Net.Sockets;
 using System.Runtime.ExceptionServices;
 using System.Windows.Forms;
 using ERP.Login;
+using Microsoft.Win32;
 
 namespace Tests
 {
@@ -89,6 +91,37 @@ namespace Tests
             Control<TextBox>(form, "PasswordTextBox").Text = password;
             Control ok = Control<Control>(form, "Ok");
             return MessageBoxes.Capture(() => ok.GetType().GetMethod("PerformClick").Invoke(ok, null));
+        }
+    }
+
+    /// <summary>The user's saved settings of both sign-in windows, put back as they were on Dispose.</summary>
+    sealed class SavedSettings : IDisposable
+    {
+        const string Root = @"Software\VB and VBA Program Settings\";
+        static readonly string[] Apps = { frmLogin.cAppName, GalroTia.FrmLogin.cAppName };
+        readonly Dictionary<string, Dictionary<string, object>> kept = new Dictionary<string, Dictionary<string, object>>();
+
+        public SavedSettings()
+        {
+            foreach (string app in Apps) Keep(Root + app);
+        }
+
+        void Keep(string path)
+        {
+            using (var key = Registry.CurrentUser.OpenSubKey(path))
+            {
+                if (key == null) return;
+                kept[path] = key.GetValueNames().ToDictionary(n => n, n => key.GetValue(n));
+                foreach (string sub in key.GetSubKeyNames()) Keep(path + "\\" + sub);
+            }
+        }
+
+        public void Dispose()
+        {
+            foreach (string app in Apps) Registry.CurrentUser.DeleteSubKeyTree(Root + app, false);
+            foreach (var key in kept)
+                using (var created = Registry.CurrentUser.CreateSubKey(key.Key))
+                    foreach (var value in key.Value) created.SetValue(value.Key, value.Value);
         }
     }
 }
