@@ -224,7 +224,7 @@ namespace ERP.Login
 
             SaveSetting(cAppName, cAppSection, "dbName", cbSqlServerName.Text);
 
-            string myLog = "#" + Eticadata.ERP.Encriptacoes.EncriptaConfigSrv(this.UsernameTextBox.Text + "|" + this.PasswordTextBox.Text, false) + "#";
+            string myLog = "#" + Eticadata.ERP.Encriptacoes.EncriptaConfigSrv(this.UsernameTextBox.Text + "|", false) + "#";
 
             SaveSetting(cAppName, cAppSection, "ConfigNet", myLog);
 
