@@ -31,6 +31,20 @@ namespace Tests
         }
 
         [Fact]
+        public void ExplodeThatFailsShowsTheErrorAndPutsCalculationBack()
+        {
+            excel.Command("A1 x");
+            excel.Calculation = Excel.Manual;
+            excel.Command("B2 =FromConsulta(\"Q1\", \"\", A1, \"2024\")");
+            excel.Command("select B2");
+
+            Assert.Single(MessageBoxes.Capture(() => excel.Run("MyButtonERPv18ExplodeTable_Click")));
+
+            Assert.Equal(Excel.Automatic, excel.Calculation);
+            Assert.True(excel.ScreenUpdating);
+        }
+
+        [Fact]
         public void ExplodeLeavesACellWithoutATableAsItIs()
         {
             excel.Command("A1 =Saldo(\"62\", 1, 3, 0, \"2024\")");

@@ -58,14 +58,15 @@ namespace GalroTia
                 // had selected when the button was pressed.
                 int Row_f = Convert.ToInt32(appExcel.ActiveSheet.Index), Rw_f = Convert.ToInt32(appExcel.ActiveCell.Row), Cl_f = Convert.ToInt32(appExcel.ActiveCell.Column);
                 ExplodeTable(Row_f, Rw_f, Cl_f);
-                // Automatic calculation and screen updating are only restored when ExplodeTable
-                // returns normally. If it throws, the catch block shows the error but leaves Excel
-                // in manual calculation with screen updating off.
+                // Automatic calculation and screen updating are restored here when ExplodeTable
+                // returns normally, and in the catch block when it throws.
                 appExcel.Calculation = (Microsoft.Office.Interop.Excel.XlCalculation)xlCalculationAutomatic;
                 appExcel.ScreenUpdating = true;
             }
             catch (Exception Exc)
             {
+                appExcel.Calculation = Microsoft.Office.Interop.Excel.XlCalculation.xlCalculationAutomatic;
+                appExcel.ScreenUpdating = true;
                 // Any failure is shown to the user as a message box with message and stack trace,
                 // and nothing is rethrown to Excel.
                 System.Windows.Forms.MessageBox.Show(Exc.Message + System.Environment.NewLine + Exc.StackTrace, MyRibbon.CaptionTitle);
