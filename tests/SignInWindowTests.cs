@@ -46,6 +46,21 @@ namespace Tests
         }
 
         [Fact]
+        public void TheLanguageListStartsOnTheUsersLanguage()
+        {
+            var ui = System.Threading.Thread.CurrentThread.CurrentUICulture;
+            System.Threading.Thread.CurrentThread.CurrentUICulture = new System.Globalization.CultureInfo("en-GB");
+            try
+            {
+                SignInWindow.Open(form => Assert.Equal("SERVICE ADDRESS", SignInWindow.Control<Label>(form, "lblService").Text));
+            }
+            finally
+            {
+                System.Threading.Thread.CurrentThread.CurrentUICulture = ui;
+            }
+        }
+
+        [Fact]
         public void GoodSignInOpensCompanyAndYearAndStopsAtTheLicence()
         {
             SignInWindow.Open(form =>

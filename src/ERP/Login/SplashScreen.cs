@@ -427,14 +427,14 @@ namespace ERP.Login
         }
 
         /// <summary>
-        /// Returns the index of the first item whose key equals pKey, using a case-sensitive
-        /// comparison. Returns 0 when none matches, including when the list is empty.
+        /// Returns the index of the first item whose key equals pKey, ignoring case (callers pass
+        /// lowercased languages). Returns 0 when none matches, including when the list is empty.
         /// </summary>
         private int GetComboIndex(string pKey) {
             int index = 0;
 
             for (int i = 0; i < cbDefaultLang.Items.Count; i++) {
-                if (((KeyValuePair<string, string>)cbDefaultLang.Items[i]).Key == pKey) {
+                if (string.Compare(((KeyValuePair<string, string>)cbDefaultLang.Items[i]).Key, pKey, true) == 0) {
                     index = i;
                     // Setting i to Count ends the loop at the first match.
                     i = cbDefaultLang.Items.Count;
