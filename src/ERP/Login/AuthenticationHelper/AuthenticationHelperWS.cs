@@ -1,4 +1,4 @@
-namespace ERP.Login.AuthenticationHelper {
+namespace ERP.Login.AuthenticationHelperWS {
     using System.Runtime.Serialization;
     using System;
     
@@ -106,11 +106,11 @@ namespace ERP.Login.AuthenticationHelper {
             "se")]
         [System.ServiceModel.FaultContractAttribute(typeof(ERP.Login.AuthenticationHelper.DomainServiceFault), Action="http://tempuri.org/AuthenticationHelperServicesoap/ChangeUserPasswordDomainServi" +
             "ceFault", Name="DomainServiceFault", Namespace="DomainServices")]
-        ERP.Login.AuthenticationHelper.ChangeUserPasswordResult ChangeUserPassword(string newPassword);
+        ERP.Login.AuthenticationHelperWS.ChangeUserPasswordResult ChangeUserPassword(string newPassword);
         
         [System.ServiceModel.OperationContractAttribute(Action="http://tempuri.org/AuthenticationHelperServicesoap/ChangeUserPassword", ReplyAction="http://tempuri.org/AuthenticationHelperServicesoap/ChangeUserPasswordRespon" +
             "se")]
-        System.Threading.Tasks.Task<ERP.Login.AuthenticationHelper.ChangeUserPasswordResult> ChangeUserPasswordAsync(string newPassword);
+        System.Threading.Tasks.Task<ERP.Login.AuthenticationHelperWS.ChangeUserPasswordResult> ChangeUserPasswordAsync(string newPassword);
         
         [System.ServiceModel.OperationContractAttribute(Action="http://tempuri.org/AuthenticationHelperServicesoap/GetLangs", ReplyAction="http://tempuri.org/AuthenticationHelperServicesoap/GetLangsResponse")]
         [System.ServiceModel.FaultContractAttribute(typeof(ERP.Login.AuthenticationHelper.DomainServiceFault), Action="http://tempuri.org/AuthenticationHelperServicesoap/GetLangsDomainServiceFault" +

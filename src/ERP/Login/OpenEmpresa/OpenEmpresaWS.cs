@@ -1,4 +1,4 @@
-namespace ERP.Login.OpenEmpresa {
+namespace ERP.Login.OpenEmpresaWS {
     using System.Runtime.Serialization;
     using System;
     
@@ -93,16 +93,16 @@ namespace ERP.Login.OpenEmpresa {
         
         [System.ServiceModel.OperationContractAttribute(Action="http://tempuri.org/OpenEmpresaServicesoap/GetConfig", ReplyAction="http://tempuri.org/OpenEmpresaServicesoap/GetConfigResponse")]
         [System.ServiceModel.FaultContractAttribute(typeof(ERP.Login.OpenEmpresa.DomainServiceFault), Action="http://tempuri.org/OpenEmpresaServicesoap/GetConfigDomainServiceFault", Name="DomainServiceFault", Namespace="DomainServices")]
-        string GetConfig(string server, string system, string codCompany, string pFilialCode, ERP.Login.OpenEmpresa.Config codConfig);
+        string GetConfig(string server, string system, string codCompany, string pFilialCode, ERP.Login.OpenEmpresaWS.Config codConfig);
         
         [System.ServiceModel.OperationContractAttribute(Action="http://tempuri.org/OpenEmpresaServicesoap/GetConfig", ReplyAction="http://tempuri.org/OpenEmpresaServicesoap/GetConfigResponse")]
-        System.Threading.Tasks.Task<string> GetConfigAsync(string server, string system, string codCompany, string pFilialCode, ERP.Login.OpenEmpresa.Config codConfig);
+        System.Threading.Tasks.Task<string> GetConfigAsync(string server, string system, string codCompany, string pFilialCode, ERP.Login.OpenEmpresaWS.Config codConfig);
         
         [System.ServiceModel.OperationContractAttribute(Action="http://tempuri.org/OpenEmpresaServicesoap/SetConfig", ReplyAction="http://tempuri.org/OpenEmpresaServicesoap/SetConfigResponse")]
         [System.ServiceModel.FaultContractAttribute(typeof(ERP.Login.OpenEmpresa.DomainServiceFault), Action="http://tempuri.org/OpenEmpresaServicesoap/SetConfigDomainServiceFault", Name="DomainServiceFault", Namespace="DomainServices")]
-        void SetConfig(string server, string system, string codCompany, string pFilialCode, ERP.Login.OpenEmpresa.Config codConfig, string value);
+        void SetConfig(string server, string system, string codCompany, string pFilialCode, ERP.Login.OpenEmpresaWS.Config codConfig, string value);
         
         [System.ServiceModel.OperationContractAttribute(Action="http://tempuri.org/OpenEmpresaServicesoap/SetConfig", ReplyAction="http://tempuri.org/OpenEmpresaServicesoap/SetConfigResponse")]
-        System.Threading.Tasks.Task SetConfigAsync(string server, string system, string codCompany, string pFilialCode, ERP.Login.OpenEmpresa.Config codConfig, string value);
+        System.Threading.Tasks.Task SetConfigAsync(string server, string system, string codCompany, string pFilialCode, ERP.Login.OpenEmpresaWS.Config codConfig, string value);
     }
 }
