@@ -456,7 +456,7 @@ namespace ERP.Login
             QueryResultOfEtiUser result = GetLoginFromServer(txtURL.Text, cbSqlServerName.Text, cbSistemName.Text, defaultLang);
             // GetSystemInfo is called only when the first result's loginResult is 0. Its text is
             // kept in myLoginInfo and becomes Info.SqlLoginInfo.
-            if (result != null && result.RootResults[0].loginResult == 0) {
+            if (result != null && result.RootResults != null && result.RootResults[0].loginResult == 0) {
                 AuthenticationHelperServicesoapClient client = GetServiceClient(txtURL.Text);
                 myLoginInfo = client.GetSystemInfo(cbSqlServerName.Text);
                 client.Close();
@@ -504,8 +504,8 @@ namespace ERP.Login
                 result = client.Login(UsernameTextBox.Text, PasswordTextBox.Text, false, customData);
             }
             catch (Exception ex) {
-                // Any failure of the call leaves result null. Only a message containing "Invalid
-                // column name" after its first character produces a dialog.
+                // Any failure of the call leaves result null, which the caller reports. A message
+                // containing "Invalid column name" after its first character also produces a dialog.
                 if (ex.Message.IndexOf("Invalid column name") > 0) {
                     MsgBoxEtiErroTraduzida(Telmebex.LoginMessages.enumMSGETI.NOMEFICHEIROIDIOMAINVALIDO, this.Text);
                 }
@@ -695,7 +695,7 @@ namespace ERP.Login
 
                     // Startup data is filled only when the SaaS login returned a database server
                     // and the service returned results.
-                    if (!string.IsNullOrEmpty(makeLoginResult.DBServer) && result.RootResults != null) {
+                    if (!string.IsNullOrEmpty(makeLoginResult.DBServer) && result != null && result.RootResults != null) {
                         // finalmente temos tudo para chamar o desktop
                         if (Telmebex.SaasSuport.LoginSaaS.GetDesktopAppSaasMode() != Telmebex.SaasSuport.SaasMode.LocalApp) {
                             // Outside LocalApp mode the startup assembly is loaded from the bin
@@ -857,7 +857,7 @@ namespace ERP.Login
                             break;
                     }
                 }
-                else if (result != null) {
+                else {
                     MsgBoxEtiErroTraduzida(Telmebex.LoginMessages.enumMSGETI.ENDPOINTINDISPONIVEL, this.Text);
                 }
             }

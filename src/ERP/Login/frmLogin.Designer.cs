@@ -258,11 +258,13 @@ namespace ERP.Login
 
                 System.ServiceModel.OperationContextScope ocs = new System.ServiceModel.OperationContextScope(aServiceClient.InnerChannel);
 
-                ERP.Login.Authentication.QueryResultOfEtiUser resEtiUsr = GetAuthServiceClient(txtURL.Text).Login(UsernameTextBox.Text, PasswordTextBox.Text, false, myAuthentication);
+                ERP.Login.Authentication.QueryResultOfEtiUser resEtiUsr = aServiceClient.Login(UsernameTextBox.Text, PasswordTextBox.Text, false, myAuthentication);
 
                 if (resEtiUsr.RootResults != null && resEtiUsr.RootResults[0].loginResult == 0)
                 {
-                    myLoginInfo = GetServiceClient(txtURL.Text).GetSystemInfo(dbServer);
+                    ERP.Login.AuthenticationHelper.AuthenticationHelperServicesoapClient helperClient = GetServiceClient(txtURL.Text);
+                    myLoginInfo = helperClient.GetSystemInfo(dbServer);
+                    helperClient.Close();
                     GalroTia.MyRibbon.ConnectOrganization = GetAuthServiceOpenEmpresa(txtURL.Text);
 
                     if (dbServer == dbServerName && dbName == sistema)
@@ -277,16 +279,18 @@ namespace ERP.Login
                     }
                     try
                     {
-                        GalroTia.MyRibbon.lstEmpresas = GetAuthServiceOpenEmpresa(txtURL.Text).GetEmpresas().RootResults.Select(f => f.Codigo).ToList();
+                        ERP.Login.OpenEmpresa.OpenEmpresaServicesoapClient empresasClient = GetAuthServiceOpenEmpresa(txtURL.Text);
+                        GalroTia.MyRibbon.lstEmpresas = empresasClient.GetEmpresas().RootResults.Select(f => f.Codigo).ToList();
                         try
                         {
-                            GalroTia.MyRibbon.lstExercicios = GetAuthServiceOpenEmpresa(txtURL.Text).GetCodigosExercicios(GalroTia.MyRibbon.defaultEmpresa);
+                            GalroTia.MyRibbon.lstExercicios = empresasClient.GetCodigosExercicios(GalroTia.MyRibbon.defaultEmpresa);
 
                         }
                         catch (System.Exception ex)
                         {
                             string msg = ex.Message;
                         }
+                        empresasClient.Close();
 
                     }
                     catch (System.Exception ex)
@@ -299,6 +303,8 @@ namespace ERP.Login
                 }
                 else
                 {
+                    ocs.Dispose();
+                    aServiceClient.Close();
                     return false;
                 }
                 ocs.Dispose();
@@ -384,7 +390,7 @@ namespace ERP.Login
             if (rk == null)
                 return defaultValue;
 
-            return (string)rk.GetValue(key, defaultValue);
+            using (rk) return (string)rk.GetValue(key, defaultValue);
         }
 
         public static string GetSetting(string applicationName, string sectionName, string key)
@@ -407,10 +413,10 @@ namespace ERP.Login
             if (rk == null)
             {
                 rk = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(_sb.ToString());
-                rk.SetValue(key, value);
+                using (rk) rk.SetValue(key, value);
                 return;
             }
-            rk.SetValue(key, value);
+            using (rk) rk.SetValue(key, value);
         }
 
         #region Windows Form Designer generated code
