@@ -77,7 +77,9 @@ Partial Public Class FrmLogin
     ' Fetching the database list needs a working address. When the address is empty or
     ' unreachable, the list stays empty.
     If ValidateUrl(ServerTextBox.Text) Then
-      Dim mylist = GetServiceClient(ServerTextBox.Text).GetServers()
+      Dim helperClient = GetServiceClient(ServerTextBox.Text)
+      Dim mylist = helperClient.GetServers()
+      helperClient.Close()
       DbComboBox.DataSource = mylist
       If Not String.IsNullOrEmpty(dbName) Then
         ' IndexOf returns -1 when the saved name is not in the list, which leaves no database
@@ -242,7 +244,7 @@ Partial Public Class FrmLogin
 
       Using (New OperationContextScope(myClient.InnerChannel))
 
-        Dim loginResult = GetAuthServiceClient(ServerTextBox.Text).Login(UsernameTextBox.Text, PasswordTextBox.Text, False, customData)
+        Dim loginResult = myClient.Login(UsernameTextBox.Text, PasswordTextBox.Text, False, customData)
         Dim myEmpresas As OpenEmpresa.Empresa()
 
         ' Only the first result is examined, and it is checked only when the server returned
@@ -253,7 +255,9 @@ Partial Public Class FrmLogin
 
             ' This stores the value that GetLoginAndPassWord reads in OK_Click, so ValidateInfo
             ' must succeed before InitializeEtiApp is called.
-            mySqlLoginInfo = GetServiceClient(ServerTextBox.Text).GetSystemInfo(sBase)
+            Dim helperClient = GetServiceClient(ServerTextBox.Text)
+            mySqlLoginInfo = helperClient.GetSystemInfo(sBase)
+            helperClient.Close()
 
 
             MyRibbon.ConnectOrganization = GetAuthServiceOpenEmpresa(ServerTextBox.Text)
@@ -293,9 +297,7 @@ Partial Public Class FrmLogin
         End If
 
       End Using
-      If result Then
-        myClient.Close()
-      End If
+      myClient.Close()
     Else
       result = False
     End If
@@ -337,13 +339,13 @@ Partial Public Class FrmLogin
           Select Case login
             Case EtiAplicacao.LoginResult.PasswordIncorrect    ' Wrong password
               MessageBox.Show(MyRibbon.myEtiApp.Resources.GetMsg(Resources.enumMSGETI.ETReq_Password_Invalid), Me.Text)
-              Me.ActiveControl = UsernameTextBox
-              UsernameTextBox.SelectAll()
+              Me.ActiveControl = PasswordTextBox
+              PasswordTextBox.SelectAll()
               result = False
             Case EtiAplicacao.LoginResult.LoginNotFound    ' User not found
               MessageBox.Show(MyRibbon.myEtiApp.Resources.GetMsg(Resources.enumMSGETI.ETlib_UserNotFound), Me.Text)
-              Me.ActiveControl = PasswordTextBox
-              PasswordTextBox.SelectAll()
+              Me.ActiveControl = UsernameTextBox
+              UsernameTextBox.SelectAll()
               result = False
             Case EtiAplicacao.LoginResult.OK      ' Login OK
               result = True
@@ -507,7 +509,9 @@ Partial Public Class FrmLogin
       ServerTextBox.Text += "/"
     End If
     If ValidateUrl(ServerTextBox.Text) Then
-      Dim mylist = GetServiceClient(ServerTextBox.Text).GetServers()
+      Dim helperClient = GetServiceClient(ServerTextBox.Text)
+      Dim mylist = helperClient.GetServers()
+      helperClient.Close()
       DbComboBox.DataSource = mylist
       dbName = DbComboBox.SelectedText
 
@@ -534,7 +538,9 @@ Partial Public Class FrmLogin
   Private Sub DbComboBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DbComboBox.SelectedIndexChanged
     Try
       If DbComboBox.SelectedItem <> Nothing Then
-        Dim mylist = GetServiceClient(ServerTextBox.Text).GetSistemas(DbComboBox.SelectedItem.ToString())
+        Dim helperClient = GetServiceClient(ServerTextBox.Text)
+        Dim mylist = helperClient.GetSistemas(DbComboBox.SelectedItem.ToString())
+        helperClient.Close()
         cbSistemas.DataSource = mylist
       End If
       ' This runs on every database change, so Me.sistema always follows the current selection.
