@@ -47,20 +47,18 @@ namespace GalroTia
             }
             try
             {
-                // These are the numeric values of Excel's XlCalculation constants for manual and
-                // automatic calculation, cast to the enum below. Manual calculation stops every
-                // inserted cell from recalculating while the table is expanded.
-                int xlCalculationManual = -4135, xlCalculationAutomatic = -4105;
+                // Manual calculation stops every inserted cell from recalculating while the table
+                // is expanded.
                 appExcel.ScreenUpdating = false;
-                appExcel.Calculation = (Microsoft.Office.Interop.Excel.XlCalculation)xlCalculationManual;
+                appExcel.Calculation = Microsoft.Office.Interop.Excel.XlCalculation.xlCalculationManual;
                 // Sheet index, active row and active column are read after calculation has been
                 // switched to manual, so the cell that ExplodeTable receives is the one the user
                 // had selected when the button was pressed.
-                int Row_f = Convert.ToInt32(appExcel.ActiveSheet.Index), Rw_f = Convert.ToInt32(appExcel.ActiveCell.Row), Cl_f = Convert.ToInt32(appExcel.ActiveCell.Column);
-                ExplodeTable(Row_f, Rw_f, Cl_f);
+                int Sheet_f = Convert.ToInt32(appExcel.ActiveSheet.Index), Rw_f = appExcel.ActiveCell.Row, Cl_f = appExcel.ActiveCell.Column;
+                ExplodeTable(Sheet_f, Rw_f, Cl_f);
                 // Automatic calculation and screen updating are restored here when ExplodeTable
                 // returns normally, and in the catch block when it throws.
-                appExcel.Calculation = (Microsoft.Office.Interop.Excel.XlCalculation)xlCalculationAutomatic;
+                appExcel.Calculation = Microsoft.Office.Interop.Excel.XlCalculation.xlCalculationAutomatic;
                 appExcel.ScreenUpdating = true;
             }
             catch (Exception Exc)
@@ -113,9 +111,8 @@ namespace GalroTia
         }
         //Devolve o código de exercício para uma determinada amplitude
         [ExcelDna.Integration.ExcelFunction(IsHidden = true, Category = "Eticadata - Diversas", Description = "22366")]
-        public static string CodigoExercicio(int @int)
+        public static string CodigoExercicio(int amplitude)
         {
-            string Amplitude = @int.ToString();
             // The active exercise code is read from the ERP application before the initialisation
             // check, so this line runs even when the function then returns an empty string.
             string Exercicio = MyRibbon.myEtiApp.ActiveExercicio.Codigo;
@@ -124,16 +121,13 @@ namespace GalroTia
                 return string.Empty;
             }
 
-            // The amplitude is turned into a string and then back into an int, so the value passed
-            // here is the same integer the cell supplied.
-            return objConfigMps.CFGet_Exercicio(Convert.ToInt32(Amplitude), Exercicio);
+            return objConfigMps.CFGet_Exercicio(amplitude, Exercicio);
         }
 
         //Devolve o código de exercício para uma determinada amplitude
         [ExcelDna.Integration.ExcelFunction(IsHidden = true, Category = "Eticadata - Diversas", Description = "26037")]
-        public static string CodigoExercicioExt(int @int, string empresa)
+        public static string CodigoExercicioExt(int amplitude, string empresa)
         {
-            string Amplitude = @int.ToString();
             if (myIsInitialized == false)
             {
                 return string.Empty;
@@ -141,7 +135,7 @@ namespace GalroTia
 
             // The amplitude is passed to the ERP as its string form, together with the company,
             // and the result is turned into text for the cell.
-            return objConfigMps.EvaluateFuncoesCodigoExercico(new object[] { Amplitude, empresa }).ToString();
+            return objConfigMps.EvaluateFuncoesCodigoExercico(new object[] { amplitude.ToString(), empresa }).ToString();
         }
 
         //Devolve um dado indicado da empresa actual
@@ -184,16 +178,15 @@ namespace GalroTia
 
         //Devolve a data e a hora actual
         [ExcelDna.Integration.ExcelFunction(IsHidden = true, Category = "Eticadata - Diversas", Description = "22386")]
-        public static string DataEHora(bool Boleano)
+        public static string DataEHora(bool ComHora)
         {
-            bool b = Boleano;
             if (myIsInitialized == false)
             {
                 return string.Empty;
             }
-            if (b)
+            if (ComHora)
             {
-                // With Boleano true the time is appended in 24-hour form, for example "05/03/2030
+                // With ComHora true the time is appended in 24-hour form, for example "05/03/2030
                 // 14:07:09". With false the result is the same as Hoje.
                 return System.DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss");
             }
