@@ -447,7 +447,7 @@ namespace ERP.Login
         /// idx must be a valid index; a SelectedIndex of -1 throws.
         /// </summary>
         protected string GetIndexToLang(int idx) {
-            return ((KeyValuePair<string, string>)cbDefaultLang.Items[idx]).Key.ToString();
+            return ((KeyValuePair<string, string>)cbDefaultLang.Items[idx]).Key;
         }
 
         //Faz a chamada ao Web Service para validar a conta do utilizador autenticação Normal
@@ -1007,7 +1007,7 @@ namespace ERP.Login
             if (cbDefaultLang.SelectedItem != null) {
                 // Empty when nothing is selected; the key is lowercased before the translation
                 // lookup.
-                language = ((KeyValuePair<string, string>)cbDefaultLang.SelectedItem).Key.ToString().ToLower();
+                language = ((KeyValuePair<string, string>)cbDefaultLang.SelectedItem).Key.ToLower();
             }
             return language;
         }
@@ -1037,7 +1037,7 @@ namespace ERP.Login
         #region Idioma
         private void TranslateMe() {
             // Called on every language change and assumes an item is selected.
-            string myCurrentLang = ((KeyValuePair<string, string>)cbDefaultLang.SelectedItem).Key.ToString().ToLower();
+            string myCurrentLang = ((KeyValuePair<string, string>)cbDefaultLang.SelectedItem).Key.ToLower();
 
             // Prefix matching sends every es-* and en-* culture to one text set. Anything not es,
             // en or fr gets Portuguese.

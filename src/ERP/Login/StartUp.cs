@@ -15,9 +15,7 @@ namespace ERP.Login
             try
             {
                 string tmpFileName = "tmpConfigAddin";
-                string myconfigPassword = string.Empty;
 
-                XmlDocument doc = new XmlDocument();
                 string tmpFile = Path.Combine(Environment.GetEnvironmentVariable("TEMP"), tmpFileName + ".xml");
                 if (File.Exists(tmpFile))
                 {

@@ -51,7 +51,6 @@ namespace ERP.Login
         }
         private void UnfocusableControl_TextChanged(object sender, EventArgs e)
         {
-            string text = ((Control)sender).Text;
             Invalidate();
         }
         private void UnfocusableControl_Paint(object sender, PaintEventArgs e)

@@ -44,7 +44,6 @@ namespace ERP.Login
         private void Ok_Click_AddIn(object sender, System.EventArgs e)
         {
             bool blnOk = false;
-            string Password = string.Empty;
             string sqlLogin = String.Empty;
             string sqlPwd = String.Empty;
 
@@ -224,9 +223,9 @@ namespace ERP.Login
 
             SaveSetting(cAppName, cAppSection, "dbName", cbSqlServerName.Text);
 
-            string myLog = "#" + Eticadata.ERP.Encriptacoes.EncriptaConfigSrv(this.UsernameTextBox.Text + "|", false) + "#";
+            string myConfigNet = "#" + Eticadata.ERP.Encriptacoes.EncriptaConfigSrv(this.UsernameTextBox.Text + "|", false) + "#";
 
-            SaveSetting(cAppName, cAppSection, "ConfigNet", myLog);
+            SaveSetting(cAppName, cAppSection, "ConfigNet", myConfigNet);
 
             SaveSetting(cAppName, cAppSection, "Sistema", cbSistemName.Text);
 
@@ -240,17 +239,12 @@ namespace ERP.Login
             {
                 string dbServer = cbSqlServerName.SelectedItem.ToString();
                 string dbName = cbSistemName.SelectedItem.ToString();
-                string language = myLanguage;
 
                 Guid sessionKey = Guid.NewGuid();
 
                 string myAuthentication;
 
-                string myLocalDbPw = string.Empty;
-
-                string locallanguage = myLanguage;
-
-                myAuthentication = Eticadata.LoginData.GetCustomData(dbServer, dbName, sessionKey.ToString(), !this.ChkIntegrado.Checked, false, locallanguage, "");
+                myAuthentication = Eticadata.LoginData.GetCustomData(dbServer, dbName, sessionKey.ToString(), !this.ChkIntegrado.Checked, false, myLanguage, "");
 
 
 
@@ -286,16 +280,14 @@ namespace ERP.Login
                             GalroTia.MyRibbon.lstExercicios = empresasClient.GetCodigosExercicios(GalroTia.MyRibbon.defaultEmpresa);
 
                         }
-                        catch (System.Exception ex)
+                        catch (System.Exception)
                         {
-                            string msg = ex.Message;
                         }
                         empresasClient.Close();
 
                     }
-                    catch (System.Exception ex)
+                    catch (System.Exception)
                     {
-                        string msg = ex.Message;
                     }
                     GalroTia.MyRibbon.urlServidor = txtURL.Text;
                     GalroTia.MyRibbon.ReloadConfig();
@@ -316,15 +308,15 @@ namespace ERP.Login
 
         private ERP.Login.OpenEmpresa.OpenEmpresaServicesoapClient GetAuthServiceOpenEmpresa(string baseUrl)
         {
-            string auditServiceUrl = System.IO.Path.Combine(baseUrl, "Services/Eticadata-RiaServices-Startup-Services-OpenEmpresaService.svc/soap");
+            string serviceUrl = System.IO.Path.Combine(baseUrl, "Services/Eticadata-RiaServices-Startup-Services-OpenEmpresaService.svc/soap");
 
-            if (auditServiceUrl.ToLower().StartsWith("https"))
+            if (serviceUrl.ToLower().StartsWith("https"))
             {
-                return new OpenEmpresa.OpenEmpresaServicesoapClient("HttpsBinding_OpenEmpresaServicesoap", new System.ServiceModel.EndpointAddress(auditServiceUrl));
+                return new OpenEmpresa.OpenEmpresaServicesoapClient("HttpsBinding_OpenEmpresaServicesoap", new System.ServiceModel.EndpointAddress(serviceUrl));
             }
             else
             {
-                return new OpenEmpresa.OpenEmpresaServicesoapClient("BasicHttpBinding_OpenEmpresaServicesoap", new System.ServiceModel.EndpointAddress(auditServiceUrl));
+                return new OpenEmpresa.OpenEmpresaServicesoapClient("BasicHttpBinding_OpenEmpresaServicesoap", new System.ServiceModel.EndpointAddress(serviceUrl));
             }
         }
 
