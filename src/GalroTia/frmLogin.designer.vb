@@ -37,7 +37,7 @@ Partial Class FrmLogin
         Me.ChkIntegrado = New System.Windows.Forms.CheckBox()
         Me.DbComboBox = New System.Windows.Forms.ComboBox()
         Me.DbLabel = New System.Windows.Forms.Label()
-        Me.ServerPasswordLabel = New System.Windows.Forms.Label()
+        Me.SqlServerLabel = New System.Windows.Forms.Label()
         Me.ServerTextBox = New System.Windows.Forms.TextBox()
         Me.ServerLabel = New System.Windows.Forms.Label()
         Me.Ok = New System.Windows.Forms.Button()
@@ -106,7 +106,7 @@ Partial Class FrmLogin
         Me.Panel1.Controls.Add(Me.ChkIntegrado)
         Me.Panel1.Controls.Add(Me.DbComboBox)
         Me.Panel1.Controls.Add(Me.DbLabel)
-        Me.Panel1.Controls.Add(Me.ServerPasswordLabel)
+        Me.Panel1.Controls.Add(Me.SqlServerLabel)
         Me.Panel1.Controls.Add(Me.ServerTextBox)
         Me.Panel1.Controls.Add(Me.ServerLabel)
         Me.Panel1.Location = New System.Drawing.Point(16, 33)
@@ -177,18 +177,18 @@ Partial Class FrmLogin
         Me.DbLabel.Text = "BASE DE DADOS DO SISTEMA"
         Me.DbLabel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'ServerPasswordLabel
+        'SqlServerLabel
         '
-        Me.ServerPasswordLabel.AutoSize = True
-        Me.ServerPasswordLabel.BackColor = System.Drawing.Color.Transparent
-        Me.ServerPasswordLabel.Font = New System.Drawing.Font("Trebuchet MS", 8.25!)
-        Me.ServerPasswordLabel.ForeColor = System.Drawing.Color.Black
-        Me.ServerPasswordLabel.Location = New System.Drawing.Point(3, 70)
-        Me.ServerPasswordLabel.Name = "ServerPasswordLabel"
-        Me.ServerPasswordLabel.Size = New System.Drawing.Size(128, 16)
-        Me.ServerPasswordLabel.TabIndex = 4
-        Me.ServerPasswordLabel.Text = "NOME DO SERVIDOR SQL"
-        Me.ServerPasswordLabel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.SqlServerLabel.AutoSize = True
+        Me.SqlServerLabel.BackColor = System.Drawing.Color.Transparent
+        Me.SqlServerLabel.Font = New System.Drawing.Font("Trebuchet MS", 8.25!)
+        Me.SqlServerLabel.ForeColor = System.Drawing.Color.Black
+        Me.SqlServerLabel.Location = New System.Drawing.Point(3, 70)
+        Me.SqlServerLabel.Name = "SqlServerLabel"
+        Me.SqlServerLabel.Size = New System.Drawing.Size(128, 16)
+        Me.SqlServerLabel.TabIndex = 4
+        Me.SqlServerLabel.Text = "NOME DO SERVIDOR SQL"
+        Me.SqlServerLabel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'ServerTextBox
         '
@@ -324,7 +324,7 @@ Partial Class FrmLogin
     Friend WithEvents Panel1 As Panel
     Friend WithEvents DbComboBox As ComboBox
     Friend WithEvents DbLabel As Label
-    Friend WithEvents ServerPasswordLabel As Label
+    Friend WithEvents SqlServerLabel As Label
     Friend WithEvents ServerTextBox As TextBox
     Friend WithEvents ServerLabel As Label
     Friend WithEvents Ok As Button

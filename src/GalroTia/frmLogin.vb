@@ -98,33 +98,33 @@ Partial Public Class FrmLogin
   Private Function GetConfigUser() As String
     Dim tmpinfo As String = GetSetting(cAppName, cAppSection, "ConfigNet", String.Empty)
 
-    Dim pwd As String
+    Dim user As String
     If Len(tmpinfo) = 0 Then
-      pwd = String.Empty
+      user = String.Empty
     ElseIf Len(tmpinfo) - 2 > 0 Then
       tmpinfo = Mid(tmpinfo, 2, Len(tmpinfo) - 2)
       tmpinfo = Encriptacoes.Decrypt(tmpinfo)
       If InStr(tmpinfo, "|") - 1 > 0 Then
-        pwd = Strings.Left(tmpinfo, InStr(tmpinfo, "|") - 1)
+        user = Strings.Left(tmpinfo, InStr(tmpinfo, "|") - 1)
       Else
-        pwd = String.Empty
+        user = String.Empty
       End If
     Else
-      pwd = String.Empty
+      user = String.Empty
     End If
 
-    GetConfigUser = pwd
+    GetConfigUser = user
   End Function
 
 
   Private Sub WriteSettings()
-    Dim pwd As String
+    Dim configNet As String
     SaveSetting(cAppName, cAppSection, "SrvUrl", ServerTextBox.Text)
     SaveSetting(cAppName, cAppSection, "dbName", DbComboBox.Text)
     ' The "#" markers added here are the ones that ReadSettings, GetConfigUser and the caller of
     ' GetLoginAndPassWord check for and strip, so the three must keep the same format.
-    pwd = "#" & Encriptacoes.Encrypt(UsernameTextBox.Text & "|" & PasswordTextBox.Text) & "#"
-    SaveSetting(cAppName, cAppSection, "ConfigNet", pwd)
+    configNet = "#" & Encriptacoes.Encrypt(UsernameTextBox.Text & "|" & PasswordTextBox.Text) & "#"
+    SaveSetting(cAppName, cAppSection, "ConfigNet", configNet)
     SaveSetting(cAppName, cAppSection, "Sistema", cbSistemas.Text)
     ' SaveSetting takes a string, so the Boolean is stored as "True" or "False".
     SaveSetting(cAppName, cAppSection, "UseWindowsLogin", ChkIntegrado.Checked)
@@ -233,12 +233,9 @@ Partial Public Class FrmLogin
       Dim sBase As String = DbComboBox.SelectedItem.ToString
       Dim sistema As String = cbSistemas.SelectedItem.ToString
 
-      Dim idiomaAux As String = myLanguage
       ' A new GUID is generated on every call, so each login sends a different footprint.
       Dim guidMachineFootprint As System.Guid = Guid.NewGuid()
-      Dim password As String = String.Empty
-      Dim lang As String = myLanguage
-      Dim customData As String = Global.Eticadata.LoginData.GetCustomData(sBase, sistema, guidMachineFootprint.ToString, Not ChkIntegrado.Checked, False, lang)
+      Dim customData As String = Global.Eticadata.LoginData.GetCustomData(sBase, sistema, guidMachineFootprint.ToString, Not ChkIntegrado.Checked, False, myLanguage)
       Dim myClient = GetAuthServiceClient(ServerTextBox.Text)
 
 
@@ -314,7 +311,6 @@ Partial Public Class FrmLogin
   ''' </summary>
   Private Sub OK_Click(sender As Object, e As EventArgs) Handles Ok.Click
     Dim result As Boolean
-    Dim tmpexercicio As String = String.Empty
     Dim tmpLogin As String = String.Empty
     Dim tmpPwdd As String = String.Empty
 
@@ -456,38 +452,38 @@ Partial Public Class FrmLogin
 
   Private Sub TranslateMe(ByVal idiomaAux As String)
 
-    MyRibbon.culture = New CultureInfoEti(idiomaAux.ToString)
+    MyRibbon.culture = New CultureInfoEti(idiomaAux)
     ' The culture's two-letter code must be PT, ES, EN or FR, because any other value makes
     ' Enum.Parse throw.
     Dim idiomaSel As Idioma = DirectCast([Enum].Parse(GetType(Idioma), MyRibbon.culture.TwoLetterISOLanguageName.ToUpper()), Idioma)
     ' myLanguage is the language that ValidateInfo sends with the login.
     myLanguage = idiomaSel.ToString
-    MyRibbon.TranslateLabels((idiomaSel.ToString))
+    MyRibbon.TranslateLabels(idiomaSel.ToString)
 
     If idiomaSel = Idioma.ES Then
       ServerLabel.Text = "DIRECCIÓN DEL SERVICIO"
-      ServerPasswordLabel.Text = "NOMBRE DEL SQL SERVER"
+      SqlServerLabel.Text = "NOMBRE DEL SQL SERVER"
       DbLabel.Text = "BASE DE DATOS DEL SISTEMA"
       IdiomaLabel.Text = "IDIOMA PREDETERMINADO"
       ChkIntegrado.Text = "Usuario de Windows"
 
     ElseIf idiomaSel = Idioma.EN Then
       ServerLabel.Text = "SERVICE ADDRESS"
-      ServerPasswordLabel.Text = "SQL SERVER NAME"
+      SqlServerLabel.Text = "SQL SERVER NAME"
       IdiomaLabel.Text = "DEFAULT LANGUAGE"
       DbLabel.Text = "SYSTEM DATABASE"
       ChkIntegrado.Text = "Integrated Login"
 
     ElseIf idiomaSel = Idioma.FR Then
       ServerLabel.Text = "ADRESSE DU SERVICE"
-      ServerPasswordLabel.Text = "NOM DU SERVEUR SQL"
+      SqlServerLabel.Text = "NOM DU SERVEUR SQL"
       DbLabel.Text = "BASE DE DONNÉES DU SYSTÈME"
       IdiomaLabel.Text = "LANGUE PAR DÉFAUT"
       ChkIntegrado.Text = "Utilisateur Windows"
 
     Else
       ServerLabel.Text = "ENDEREÇO DO SERVIÇO"
-      ServerPasswordLabel.Text = "NOME DO SERVIDOR SQL"
+      SqlServerLabel.Text = "NOME DO SERVIDOR SQL"
       DbLabel.Text = "BASE DE DADOS DE SISTEMA"
       ChkIntegrado.Text = "Utilizador Windows"
       IdiomaLabel.Text = "IDIOMA POR DEFEITO"
