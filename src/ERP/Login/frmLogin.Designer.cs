@@ -166,10 +166,10 @@ namespace ERP.Login
             ChkIntegrado.Visible = false;
 
             txtURL.Text = GetSetting(cAppName, cAppSection, "SrvUrl", String.Empty);
-            string srv = GetSetting(cAppName, cAppSection, "ConfigNet", String.Empty);
-            if (srv.Length - 2 > 0)
+            string myConfigNet = GetSetting(cAppName, cAppSection, "ConfigNet", String.Empty);
+            if (myConfigNet.Length - 2 > 0)
             {
-                myLoginInfo = srv.Substring(1, srv.Length - 2);
+                myLoginInfo = myConfigNet.Substring(1, myConfigNet.Length - 2);
                 string login = String.Empty;
                 string pwd = String.Empty;
                 GetSQLLoginAndPassWord(ref login, ref pwd);
